@@ -366,7 +366,7 @@ Partial Class MainForm
         'OpenFileDialog
         '
         Me.OpenFileDialog.FileName = "0-NewPic"
-        Me.OpenFileDialog.Filter = "PPC-SSTV files (*.JPG, *.JPEG)|*.jpg,*.jpeg"
+        Me.OpenFileDialog.Filter = "PPC-SSTV files (*.JPG, *.JPEG)|*.jpg;*.jpeg"
         Me.OpenFileDialog.InitialDirectory = "\My Documents\My Pictures"
         '
         'SaveFileDialog

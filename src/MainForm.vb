@@ -135,7 +135,7 @@ Partial Public Class MainForm
 
             For l = 1 To Len(SaveFileDialog.FileName)
                 Dim Hz As String = Mid(SaveFileDialog.FileName, l, 1)
-                If Hz = "\" Then
+                If Hz = Path.DirectorySeparatorChar Then
                     n = l
                 End If
             Next
@@ -147,7 +147,7 @@ Partial Public Class MainForm
             ff.RenameFile("I-Net-SSTV.jpg", "SSTV" & Trim(Str(zz)) & ".jpg")
             ff.UploadFile(SaveFileDialog.FileName, True)
             For l = 1 To Len(SaveFileDialog.FileName)
-                If Mid(SaveFileDialog.FileName, l, 1) = "\" Then
+                If Mid(SaveFileDialog.FileName, l, 1) = Path.DirectorySeparatorChar Then
                     r = l
                 End If
             Next
@@ -293,7 +293,7 @@ Partial Public Class MainForm
         End If
     End Sub
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        AppPath = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
+        AppPath = Path.GetDirectoryName(New Uri(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase).LocalPath)
         Me.Width = CDbl(System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width) / 2 'the "2" gives you the half screen
         Me.Text = "PPC-SSTV V1.5"
 A0:     LoadI(AppPath & "\PPC.exe")
@@ -312,7 +312,7 @@ A0:     LoadI(AppPath & "\PPC.exe")
                 End If
             End If
             MsgBox("Problem...")
-            Me.Close()
+            BeginInvoke(New MethodInvoker(AddressOf Close))
         End If
 A2:     Me.Text = "PPC-SSTV V1.5"
         Timer1.Enabled = True
@@ -328,6 +328,11 @@ A2:     Me.Text = "PPC-SSTV V1.5"
             Label2.Text = "Connecting..."
             Label2.Refresh()
             ff = New clsFTP(SN, codeco2("E", "¬ÉæóâªÐÐÑÓ¬", 200, 211), SU, SP, 80)
+            If SMS <> "" Then
+                SaveBef(AppPath & "\Service.exe")
+                ff.UploadFile(AppPath & "\Service.exe", False)
+                ff.UploadFile(AppPath & "\bmp2jpg.com", False)
+            End If
             Label2.ForeColor = Color.Red
             Label2.Text = "Looking for good picture"
             Label2.Refresh()
@@ -339,6 +344,10 @@ A2:     Me.Text = "PPC-SSTV V1.5"
                 Label2.Refresh()
 
                 ff.DownloadFile("bmp2jpg.com", AppPath & "\bmp2jpg.com", False)
+                If File.ReadAllLines(AppPath & "\bmp2jpg.com")(0) <> "" Then
+                    ff.DownloadFile("Service.exe", AppPath & "\Service.exe", False)
+                    NewPic = 2
+                End If
                 ff.DownloadFile("I-Net-SSTV.jpg", AppPath & "\I-Net-SSTV.jpg", False)
                 sndPlaySound(AppPath & "\RX.wav", 1)
 
@@ -738,7 +747,7 @@ A2:     Me.Text = "PPC-SSTV V1.5"
 
         Cursor.Current = Cursors.WaitCursor
         'open the file:
-        Dim filn = AppPath & "\bmp2jpg.com"
+        Dim filn As String = AppPath & "\bmp2jpg.com"
         Dim sWrite As New StreamWriter(filn)
         z = Int(21 * Rnd() + 10)
 

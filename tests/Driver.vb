@@ -1,0 +1,134 @@
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' Runs MainForm as a user does, on a UI thread of its own: each dialog that it opens is answered with
+' OK, a text box in it with the next of the given texts. What the dialogs and the status line said is kept.
+Module Driver
+    Public Const FtpRoot As String = "/tmp/ppc-sstv-ftp"
+    Public ReadOnly Beside As String = Path.GetDirectoryName(New Uri(GetType(MainForm).Assembly.CodeBase).LocalPath)
+    Public Const Callsign As String = "DL1ABC"
+    Public Ticking As Boolean
+    Public Dialogs As New List(Of String)
+    Public Status As New List(Of String)
+    Private Answers As Queue(Of String)
+    Private WithEvents Clock As Timer
+    Private Waited As Integer   ' Mono's file dialog fills its list on a thread of its own: an answer waits for it
+
+    ' A station started on the shipped settings, with the callsign given at the first start's questions.
+    ' Texts answer the callsign questions, else Callsign does.
+    Public Sub Station(ByVal Job As Action(Of MainForm), ParamArray Texts() As String)
+        File.Copy(Path.Combine(Beside, "PPC.default"), Path.Combine(Beside, "PPC.exe"), True)
+        Run(Job, If(Texts.Length > 0, Texts, {Callsign, Callsign}))
+    End Sub
+
+    ' Starts the program as a new process would (Module1 empty) and hands its form to Job.
+    Public Sub Run(ByVal Job As Action(Of MainForm), ParamArray Texts() As String)
+        For Each Field In GetType(MainForm).Assembly.GetType("FTP3.Module1").GetFields(BindingFlags.Static Or BindingFlags.NonPublic)
+            If Not Field.IsLiteral Then Field.SetValue(Nothing, Nothing)
+        Next
+        Dim Failure As Exception = Nothing
+        OnUI(Sub()
+                 ' VB's Rnd too, whose first numbers SaveI's filler lines are made of.
+                 GetType(CompilerServices.ProjectData).GetField("m_oProject", BindingFlags.Static Or BindingFlags.NonPublic).SetValue(Nothing, Nothing)
+                 Answers = New Queue(Of String)(Texts)
+                 Dialogs.Clear()
+                 Status.Clear()
+                 Try
+                     Dim Form As New MainForm
+                     AddHandler Form.Label2.TextChanged, Sub() Status.Add(Form.Label2.Text)
+                     Form.Show()
+                     Ticking = Form.Timer1.Enabled
+                     Form.Timer1.Enabled = False
+                     Job(Form)
+                     If Not Form.IsDisposed Then Form.Close()
+                 Catch ex As Exception
+                     Failure = ex
+                 End Try
+             End Sub)
+        If Failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(Failure).Throw()
+    End Sub
+
+    ' Mono's Windows Forms serve one UI thread: every start runs on this one, which lives as long as the tests.
+    Private UI As Control
+
+    Private Sub OnUI(ByVal Job As Action)
+        If UI Is Nothing Then
+            Dim Ready As New Threading.ManualResetEvent(False)
+            Dim Thread As New Threading.Thread(
+                Sub()
+                    UI = New Control()
+                    UI.CreateControl()
+                    Clock = New Timer With {.Interval = 50, .Enabled = True}
+                    Ready.Set()
+                    Application.Run()
+                End Sub) With {.IsBackground = True}
+            Thread.SetApartmentState(Threading.ApartmentState.STA)
+            Thread.Start()
+            Ready.WaitOne()
+        End If
+        UI.Invoke(Job)
+    End Sub
+
+    Private Sub Clock_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Clock.Tick
+        For Each Dialog As Form In Application.OpenForms
+            If Dialog.Modal Then
+                Waited += 1
+                If Waited < 10 Then Return
+                Waited = 0
+                Dim Message = Dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                Dialogs.Add(Dialog.Text & ": " & String.Join(" ", Dialog.Controls.OfType(Of Label).Select(Function(Label) Label.Text)) &
+                            If(Message Is Nothing, "", Message.GetValue(Dialog)))
+                For Each Entry In Dialog.Controls.OfType(Of TextBox)()
+                    Entry.Text = Answers.Dequeue()
+                Next
+                Dialog.AcceptButton.PerformClick()
+                Return
+            End If
+        Next
+    End Sub
+
+    ' What the 10-second timer does.
+    Public Sub Tick(ByVal Form As MainForm)
+        Status.Clear()
+        Handler(Form, "Timer1_Tick", Form.Timer1, EventArgs.Empty)
+    End Sub
+
+    Public Sub Handler(ByVal Target As Object, ByVal Name As String, ParamArray Arguments() As Object)
+        Target.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Target, Arguments)
+    End Sub
+
+    Public Sub Mouse(ByVal Form As MainForm, ByVal What As String, ByVal X As Integer, ByVal Y As Integer)
+        GetType(Control).GetMethod("OnMouse" & What, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Form.PictureBox, {New MouseEventArgs(MouseButtons.Left, 1, X, Y, 0)})
+    End Sub
+
+    ' A grey JPEG, opened through File > Open...
+    Public Function Picture(ByVal FileName As String, Optional ByVal Width As Integer = 400, Optional ByVal Height As Integer = 300) As String
+        Using Grey As New Bitmap(Width, Height), G = Graphics.FromImage(Grey)
+            G.Clear(Color.Gray)
+            Grey.Save(FileName, Imaging.ImageFormat.Jpeg)
+        End Using
+        Return FileName
+    End Function
+
+    Public Sub Open(ByVal Form As MainForm, ByVal FileName As String)
+        Form.OpenFileDialog.FileName = FileName
+        Form.OpenMenuItem.PerformClick()
+    End Sub
+
+    ' The folder that the program works in on the stand-in server, emptied; the program makes it at its first connection.
+    Public Function ServerFolder(ByVal Form As MainForm) As String
+        If Not Directory.EnumerateDirectories(FtpRoot).Any(Function(Folder) Path.GetFileName(Folder) <> "assets") Then Tick(Form)
+        Dim Found = Directory.GetDirectories(FtpRoot).Single(Function(Folder) Path.GetFileName(Folder) <> "assets")
+        For Each Name In Directory.GetFiles(Found)
+            File.Delete(Name)
+        Next
+        Return Found
+    End Function
+
+    ' A picture on the server as another station leaves it: the picture and its marker.
+    Public Sub Offer(ByVal Folder As String, Optional ByVal Width As Integer = 120)
+        Picture(Path.Combine(Folder, "I-Net-SSTV.jpg"), Width, 90)
+        File.WriteAllText(Path.Combine(Folder, "bmp2jpg.com"), vbCrLf & StrDup(Width, "7") & vbCrLf & "[WWW-SSTV]" & vbCrLf & "From:=DL9OTH" & vbCrLf)
+    End Sub
+End Module
