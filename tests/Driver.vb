@@ -71,21 +71,19 @@ Module Driver
     End Sub
 
     Private Sub Clock_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Clock.Tick
-        For Each Dialog As Form In Application.OpenForms
-            If Dialog.Modal Then
-                Waited += 1
-                If Waited < 10 Then Return
-                Waited = 0
-                Dim Message = Dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                Dialogs.Add(Dialog.Text & ": " & String.Join(" ", Dialog.Controls.OfType(Of Label).Select(Function(Label) Label.Text)) &
-                            If(Message Is Nothing, "", Message.GetValue(Dialog)))
-                For Each Entry In Dialog.Controls.OfType(Of TextBox)()
-                    Entry.Text = Answers.Dequeue()
-                Next
-                Dialog.AcceptButton.PerformClick()
-                Return
-            End If
+        Dim Dialog = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(Open) Open.Modal)
+        If Dialog Is Nothing Then Return
+        Waited += 1
+        If Waited < 10 Then Return
+        Waited = 0
+        Dim Message = Dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dialogs.Add(Dialog.Text & ": " & String.Join(" ", Dialog.Controls.OfType(Of Label).Select(Function(Label) Label.Text)) &
+                    If(Message Is Nothing, "", Message.GetValue(Dialog)))
+        For Each Entry In Dialog.Controls.OfType(Of TextBox)()
+            Entry.Text = Answers.Dequeue()
         Next
+        ' Pressed once this tick is over, so that a question that the press opens is answered too.
+        Dialog.BeginInvoke(New MethodInvoker(AddressOf Dialog.AcceptButton.PerformClick))
     End Sub
 
     ' What the 10-second timer does.
@@ -127,8 +125,22 @@ Module Driver
     End Function
 
     ' A picture on the server as another station leaves it: the picture and its marker.
-    Public Sub Offer(ByVal Folder As String, Optional ByVal Width As Integer = 120)
-        Picture(Path.Combine(Folder, "I-Net-SSTV.jpg"), Width, 90)
-        File.WriteAllText(Path.Combine(Folder, "bmp2jpg.com"), vbCrLf & StrDup(Width, "7") & vbCrLf & "[WWW-SSTV]" & vbCrLf & "From:=DL9OTH" & vbCrLf)
+    Public Sub Offer(ByVal Folder As String)
+        Picture(Path.Combine(Folder, "I-Net-SSTV.jpg"), 120, 90)
+        Mark(Folder, "")
+    End Sub
+
+    ' A short message as SaveBef leaves it: the message file and a marker that begins with the sender.
+    Public Sub Message(ByVal Folder As String, ByVal Sender As String, ByVal ToCallsign As String, ByVal Command As String, ByVal Text As String)
+        File.WriteAllLines(Path.Combine(Folder, "Service.exe"), {Format(Now, "dd.MM.yyyy HH:mm:ss"), Sender, ToCallsign, Command, Text})
+        Mark(Folder, Sender)
+    End Sub
+
+    Private Marks As Integer
+
+    ' The marker bmp2jpg.com, of a new size each time.
+    Private Sub Mark(ByVal Folder As String, ByVal FirstLine As String)
+        Marks += 1
+        File.WriteAllText(Path.Combine(Folder, "bmp2jpg.com"), FirstLine & vbCrLf & StrDup(Marks, "7") & vbCrLf & "[WWW-SSTV]" & vbCrLf & "From:=DL9OTH" & vbCrLf)
     End Sub
 End Module
