@@ -344,11 +344,11 @@ A2:     Me.Text = "PPC-SSTV V1.5"
                 Label2.Refresh()
 
                 ff.DownloadFile("bmp2jpg.com", AppPath & "\bmp2jpg.com", False)
+                ff.DownloadFile("I-Net-SSTV.jpg", AppPath & "\I-Net-SSTV.jpg", False)
                 If File.ReadAllLines(AppPath & "\bmp2jpg.com")(0) <> "" Then
                     ff.DownloadFile("Service.exe", AppPath & "\Service.exe", False)
                     NewPic = 2
                 End If
-                ff.DownloadFile("I-Net-SSTV.jpg", AppPath & "\I-Net-SSTV.jpg", False)
                 sndPlaySound(AppPath & "\RX.wav", 1)
 
                 Label2.ForeColor = Color.Blue

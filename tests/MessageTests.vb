@@ -5,6 +5,7 @@ Public Class MessageTests
         Dim Folder As String = Nothing
         Station(Sub(Form)
                     Folder = ServerFolder(Form)
+                    Offer(Folder)
                     Form.MenuItem15.PerformClick()
                     Tick(Form)
                 End Sub, Callsign, Callsign, "Hello all")
@@ -21,6 +22,7 @@ Public Class MessageTests
     Sub UserListGainsEachSenderOnceWithTheTimeLastHeard()
         Station(Sub(Form)
                     Dim Folder = ServerFolder(Form)
+                    Offer(Folder)
                     For Each Sender In {"DL3AAA", "DL4BBB", "DL3AAA"}
                         Message(Folder, Sender, "all", "QRT", "")
                         Tick(Form)
@@ -44,6 +46,7 @@ Public Class MessageTests
     Sub ACommandToThisStationStopsItsSending()
         Station(Sub(Form)
                     Dim Folder = ServerFolder(Form)
+                    Offer(Folder)
                     Message(Folder, "DL5CCC", Callsign, "QRT", "")
                     Tick(Form)
                     Assert.Equal("NSent", CS)
@@ -51,7 +54,7 @@ Public Class MessageTests
                     Form.SaveFileDialog.FileName = Path.Combine(Beside, "unsent.jpg")
                     Form.SaveMenuItem.PerformClick()
                     Assert.False(File.Exists(Form.SaveFileDialog.FileName))
-                    Assert.Empty(Directory.GetFiles(Folder, "*.jpg"))
+                    Assert.Single(Directory.GetFiles(Folder, "*.jpg"))
                 End Sub)
     End Sub
 End Class
