@@ -15,8 +15,7 @@ Module Driver
     Private WithEvents Clock As Timer
     Private Waited As Integer   ' Mono's file dialog fills its list on a thread of its own: an answer waits for it
 
-    ' A station started on the shipped settings, with the callsign given at the first start's questions.
-    ' Texts answer the callsign questions, else Callsign does.
+    ' A station started on the shipped settings: Texts answer the first start's questions, else Callsign does.
     Public Sub Station(ByVal Job As Action(Of MainForm), ParamArray Texts() As String)
         File.Copy(Path.Combine(Beside, "PPC.default"), Path.Combine(Beside, "PPC.exe"), True)
         Run(Job, If(Texts.Length > 0, Texts, {Callsign, Callsign}))
