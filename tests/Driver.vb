@@ -2,8 +2,8 @@ Imports System.Reflection
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-' Runs MainForm as a user does, on a UI thread of its own: each dialog that it opens is answered with
-' OK, a text box in it with the next of the given texts. What the dialogs and the status line said is kept.
+' Runs MainForm as a user does: each dialog that it opens is answered with OK, a text box in it with
+' the next of the given texts. What the dialogs and the status line said is kept.
 Module Driver
     Public Const FtpRoot As String = "/tmp/ppc-sstv-ftp"
     Public ReadOnly Beside As String = Path.GetDirectoryName(New Uri(GetType(MainForm).Assembly.CodeBase).LocalPath)
@@ -26,47 +26,25 @@ Module Driver
         For Each Field In GetType(MainForm).Assembly.GetType("FTP3.Module1").GetFields(BindingFlags.Static Or BindingFlags.NonPublic)
             If Not Field.IsLiteral Then Field.SetValue(Nothing, Nothing)
         Next
-        Dim Failure As Exception = Nothing
-        OnUI(Sub()
-                 ' VB's Rnd too, whose first numbers SaveI's filler lines are made of.
-                 GetType(CompilerServices.ProjectData).GetField("m_oProject", BindingFlags.Static Or BindingFlags.NonPublic).SetValue(Nothing, Nothing)
-                 Answers = New Queue(Of String)(Texts)
-                 Dialogs.Clear()
-                 Status.Clear()
-                 Try
-                     Dim Form As New MainForm
-                     AddHandler Form.Label2.TextChanged, Sub() Status.Add(Form.Label2.Text)
-                     Form.Show()
-                     Ticking = Form.Timer1.Enabled
-                     Form.Timer1.Enabled = False
-                     Job(Form)
-                     If Not Form.IsDisposed Then Form.Close()
-                 Catch ex As Exception
-                     Failure = ex
-                 End Try
-             End Sub)
-        If Failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(Failure).Throw()
-    End Sub
-
-    ' Mono's Windows Forms serve one UI thread: every start runs on this one, which lives as long as the tests.
-    Private UI As Control
-
-    Private Sub OnUI(ByVal Job As Action)
-        If UI Is Nothing Then
-            Dim Ready As New Threading.ManualResetEvent(False)
-            Dim Thread As New Threading.Thread(
-                Sub()
-                    UI = New Control()
-                    UI.CreateControl()
-                    Clock = New Timer With {.Interval = 50, .Enabled = True}
-                    Ready.Set()
-                    Application.Run()
-                End Sub) With {.IsBackground = True}
-            Thread.SetApartmentState(Threading.ApartmentState.STA)
-            Thread.Start()
-            Ready.WaitOne()
-        End If
-        UI.Invoke(Job)
+        ' VB's Rnd too, whose first numbers SaveI's filler lines are made of.
+        GetType(CompilerServices.ProjectData).GetField("m_oProject", BindingFlags.Static Or BindingFlags.NonPublic).SetValue(Nothing, Nothing)
+        Answers = New Queue(Of String)(Texts)
+        Dialogs.Clear()
+        Status.Clear()
+        Clock = New Timer With {.Interval = 50, .Enabled = True}
+        Dim Form As New MainForm
+        Try
+            AddHandler Form.Label2.TextChanged, Sub() Status.Add(Form.Label2.Text)
+            Form.Show()
+            Ticking = Form.Timer1.Enabled
+            Form.Timer1.Enabled = False
+            Job(Form)
+        Finally
+            ' Save as + TX starts the timer again, and a closed form doesn't stop it.
+            Form.Timer1.Dispose()
+            If Not Form.IsDisposed Then Form.Close()
+            Clock.Dispose()
+        End Try
     End Sub
 
     Private Sub Clock_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Clock.Tick
