@@ -38,7 +38,7 @@ Partial Public Class MainForm
                 PictureBox.Enabled = True
             Finally
                 Cursor.Current = Cursors.Default
-                SaveMenuItem.Enabled = True
+                SaveMenuItem.Enabled = Not IsNothing(Image)
             End Try
         Catch ex As Exception
             MessageBox.Show(String.Format("Failed to load file {0}:", OpenFileDialog.FileName), _
@@ -109,7 +109,6 @@ Partial Public Class MainForm
         Dim ret = SaveFileDialog.ShowDialog()
         If ret <> DialogResult.OK Then Return
 
-        JPEGQuality = (Int(16 * Rnd() + 85)).ToString
         JPEGator.Bitmap.Save(SaveFileDialog.FileName, Image, CInt(JPEGQuality))
 
         Try
@@ -173,9 +172,9 @@ Partial Public Class MainForm
 
 
     Private Sub ExitMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExitMenuItem.Click
-        Geändert = False
         If Geändert = True Then
             SaveI(AppPath & "\PPC.exe")
+            Geändert = False
         End If
         Me.Close()
     End Sub
@@ -218,17 +217,19 @@ Partial Public Class MainForm
         Dim dx As Single = p2.X - p1.X
         Dim dy As Single = p2.Y - p1.Y
         Dim length As Single = CType(Math.Sqrt(dx * dx + dy * dy), Single)
+        Dim myBrush As New SolidBrush(color)
         If Math.Abs(length) > 0.01 Then
             dx = dx * Width / (2.0! * length)
             dy = dy * Width / (2.0! * length)
-            g.FillPolygon(New SolidBrush(color), New Point() {New Point(CInt(Math.Round(p1.X - dy)), CInt(Math.Round(p1.Y + dx))), _
+            g.FillPolygon(myBrush, New Point() {New Point(CInt(Math.Round(p1.X - dy)), CInt(Math.Round(p1.Y + dx))), _
                                                              New Point(CInt(Math.Round(p1.X + dy)), CInt(Math.Round(p1.Y - dx))), _
                                                              New Point(CInt(Math.Round(p2.X + dy)), CInt(Math.Round(p2.Y - dx))), _
                                                              New Point(CInt(Math.Round(p2.X - dy)), CInt(Math.Round(p2.Y + dx)))})
         End If
         Dim half As Single = CType(Width / 2.0!, Single)
-        g.FillEllipse(New SolidBrush(color), CInt(Math.Round(p1.X - half)), CInt(Math.Round(p1.Y - half)), Width, Width)
-        g.FillEllipse(New SolidBrush(color), CInt(Math.Round(p2.X - half)), CInt(Math.Round(p2.Y - half)), Width, Width)
+        g.FillEllipse(myBrush, CInt(Math.Round(p1.X - half)), CInt(Math.Round(p1.Y - half)), Width, Width)
+        g.FillEllipse(myBrush, CInt(Math.Round(p2.X - half)), CInt(Math.Round(p2.Y - half)), Width, Width)
+        myBrush.Dispose()
     End Sub
 
     Dim LastPencilPos As Point
@@ -239,10 +240,10 @@ Partial Public Class MainForm
             DrawLineEx(g, TextBox.ForeColor, CurrentPencilStrong, LastPencilPos, New Point(e.X, e.Y))
             g.Dispose()
             '---------
-            Dim x1 = Math.Min(LastPencilPos.X - CurrentPencilStrong, e.X)
-            Dim x2 = Math.Max(LastPencilPos.X + CurrentPencilStrong, e.X)
-            Dim y1 = Math.Min(LastPencilPos.Y - CurrentPencilStrong, e.Y)
-            Dim y2 = Math.Max(LastPencilPos.Y + CurrentPencilStrong, e.Y)
+            Dim x1 = Math.Min(LastPencilPos.X, e.X) - CurrentPencilStrong
+            Dim x2 = Math.Max(LastPencilPos.X, e.X) + CurrentPencilStrong
+            Dim y1 = Math.Min(LastPencilPos.Y, e.Y) - CurrentPencilStrong
+            Dim y2 = Math.Max(LastPencilPos.Y, e.Y) + CurrentPencilStrong
             PictureBox.Invalidate(New Rectangle(x1, y1, x2 - x1 + 1, y2 - y1 + 1))
 
             LastPencilPos.X = e.X
@@ -358,8 +359,10 @@ A2:     Me.Text = "PPC-SSTV V1.5"
                 Label2.ForeColor = Color.DarkGreen
                 Label2.Text = "No new Picture"
             End If
+            Dim OldImage As Bitmap = Image
             Image = JPEGator.Bitmap.FromFile(AppPath & "\I-Net-SSTV.jpg")
             PictureBox.Image = Image
+            If IsNothing(OldImage) = False Then OldImage.Dispose()
             PictureBox.Size = Image.Size
             PictureBox.Location = New Point(0, 0)
             PictureBox.Enabled = True
@@ -389,7 +392,7 @@ A2:     Me.Text = "PPC-SSTV V1.5"
                 Case 1, 3, 5, 7, 9, 11, 13, 15, 17, 19, 21, 23, 25, 27, 29, 31, 33, 35, 37, 39, 41, 43, 45, 47, 49, 51, 53, 55, 57, 59
                 Case Else
                     Dim zeit, tx1 As String
-                    zeit = Format(Now, "HH-mm_") & Format(Now, "dd-mm-yy")
+                    zeit = Format(Now, "HH-mm_") & Format(Now, "dd-MM-yy")
                     tx1 = AppPath & "\" & CS & "_PPC " & zeit & ".inf"
                     Dim sw As New StreamWriter(tx1)
 
@@ -642,9 +645,10 @@ A2:     Me.Text = "PPC-SSTV V1.5"
         Dim n As Object
 
         Cursor.Current = Cursors.WaitCursor
+        Dim sRead As StreamReader = Nothing
         Try
             'open the file:
-            Dim sRead As New StreamReader(FName)
+            sRead = New StreamReader(FName)
             Do
                 n = n + 1
                 Zeile = sRead.ReadLine
@@ -700,10 +704,10 @@ A2:     Me.Text = "PPC-SSTV V1.5"
                         CS = codeco2("E", Zeile, 164, 18)
                 End Select
             Loop Until Zeile Is Nothing
-            sRead.Close()
         Catch ex As Exception
             Label2.Text = ex.Message
         Finally
+            If IsNothing(sRead) = False Then sRead.Close()
         End Try
         Cursor.Current = Cursors.Default
     End Sub
@@ -800,9 +804,10 @@ A2:     Me.Text = "PPC-SSTV V1.5"
         Dim Zeile, n
 
         Cursor.Current = Cursors.WaitCursor
+        Dim sRead As StreamReader = Nothing
         Try
             'open the file:
-            Dim sRead As New StreamReader(FName)
+            sRead = New StreamReader(FName)
             Do
                 n = n + 1
                 Zeile = sRead.ReadLine
@@ -842,6 +847,7 @@ A2:     Me.Text = "PPC-SSTV V1.5"
         Catch ex As Exception
             Label2.Text = ex.Message
         Finally
+            If IsNothing(sRead) = False Then sRead.Close()
             ToCS = ""
             Bef = ""
             SMS = ""

@@ -72,7 +72,7 @@ Public Class ExchangeTests
                         Threading.Thread.Sleep(1000)
                     Loop
                     Tick(Form)
-                    Dim Name = Callsign & "_PPC " & Format(Now, "HH-mm_") & Format(Now, "dd-mm-yy") & ".inf"
+                    Dim Name = Callsign & "_PPC " & Format(Now, "HH-mm_") & Format(Now, "dd-MM-yy") & ".inf"
                     Assert.True(File.Exists(Path.Combine(Folder, Name)))
                     Assert.False(File.Exists(Path.Combine(Beside, Name)))
                 End Sub)

@@ -27,6 +27,7 @@ Public Class FormTests
                     File.WriteAllText(Path.Combine(Beside, "text.jpg"), "no picture")
                     Open(Form, Path.Combine(Beside, "text.jpg"))
                     Assert.StartsWith("Error: Failed to load file " & Path.Combine(Beside, "text.jpg"), Dialogs.Last())
+                    Assert.False(Form.SaveMenuItem.Enabled)
                 End Sub)
     End Sub
 
@@ -74,14 +75,16 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Sub ResizeReLaysThePictureAndExitCloses()
+    Sub ResizeReLaysThePictureAndExitKeepsTheSettings()
         Station(Sub(Form)
                     Form.m_Resize.PerformClick()
                     Assert.Equal(Form.Width - 13, Form.PictureBox.Width)
                     Form.m_Resize.PerformClick()
                     Assert.Equal(Form.Width - 105, Form.PictureBox.Width)
+                    Form.MenuItem11.PerformClick()  ' Size 30
                     Form.ExitMenuItem.PerformClick()
                     Assert.True(Form.IsDisposed)
                 End Sub)
+        Run(Sub(Form) Assert.Equal(30.0!, Form.TextBox.Font.Size))
     End Sub
 End Class
