@@ -442,7 +442,7 @@ A2:     Me.Text = "PPC-SSTV V1.5"
         Label2.Width = Me.Width - 13
     End Sub
 
-    Private Sub MenuItem5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_Resize.Click
+    Private Sub m_Resize_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_Resize.Click
         m_Resize.Checked = Not m_Resize.Checked
         AnzeigeÄndern()
     End Sub
@@ -480,7 +480,7 @@ A2:     Me.Text = "PPC-SSTV V1.5"
     End Sub
 
 
-    Private Sub MenuItem5_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
+    Private Sub MenuItem5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
         FontForecolor = "1"
         TextBox.ForeColor = Color.White
         Geändert = True
