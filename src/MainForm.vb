@@ -93,7 +93,7 @@ Partial Public Class MainForm
         Fontfont = New Font("Arial", 10, System.Drawing.FontStyle.Bold)
         TextBox.Font = Fontfont
         TextBox.Location = New Point(3 + PictureBox.Left, -2)
-        TextBox.Text = "PPC-SSTV V1.5 - " & Format(Now, "dd.MM.yyyy HH:mm") & " - " & CS
+        TextBox.Text = VNr & " - " & Format(Now, "dd.MM.yyyy HH:mm") & " - " & CS
         TextBox.Visible = True
         TextBox.Focus()
         Editing = True
@@ -262,7 +262,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub TextBox_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox.KeyDown
-        If e.KeyCode = 13 Then  ' VK_RETURN
+        If e.KeyCode = Keys.Return Then
             Me.Focus()
             e.Handled = True
         End If
@@ -296,7 +296,7 @@ Partial Public Class MainForm
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         AppPath = Path.GetDirectoryName(New Uri(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase).LocalPath)
         Me.Width = CDbl(System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width) / 2 'the "2" gives you the half screen
-        Me.Text = "PPC-SSTV V1.5"
+        Me.Text = VNr
 A0:     LoadI(AppPath & "\PPC.exe")
         If UCase(CS) = "NOCALL" Then
             Dim Hz As String = InputBox("Enter your HAM-Radio Callsign:", "First running...")
@@ -315,7 +315,7 @@ A0:     LoadI(AppPath & "\PPC.exe")
             MsgBox("Problem...")
             BeginInvoke(New MethodInvoker(AddressOf Close))
         End If
-A2:     Me.Text = "PPC-SSTV V1.5"
+A2:     Me.Text = VNr
         Timer1.Enabled = True
     End Sub
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
@@ -841,7 +841,7 @@ A2:     Me.Text = "PPC-SSTV V1.5"
                 Geändert = True
             End If
             If RxSMS <> "" Then
-                MsgBox(RxSMS, 64 Or 0, "SMS von: " & RxVonCs)
+                MsgBox(RxSMS, vbInformation Or vbOKOnly, "SMS von: " & RxVonCs)
             End If
 
         Catch ex As Exception
@@ -856,7 +856,7 @@ A2:     Me.Text = "PPC-SSTV V1.5"
     End Sub
 
     Private Sub RxUser_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-        If MouseButtons = &H100000 Then
+        If MouseButtons = MouseButtons.Left Then
 
             RxUser.Visible = False
         End If
