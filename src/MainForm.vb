@@ -18,8 +18,7 @@ Partial Public Class MainForm
     Private Sub OpenMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OpenMenuItem.Click
 
         Timer1.Enabled = False
-        Dim ret = OpenFileDialog.ShowDialog()
-        If ret <> DialogResult.OK Then Return
+        If OpenFileDialog.ShowDialog() <> DialogResult.OK Then Return
         Try
             Cursor.Current = Cursors.WaitCursor
             If IsNothing(Image) = False Then
@@ -89,9 +88,7 @@ Partial Public Class MainForm
             End Select
         Next
         TextBox.ForeColor = System.Drawing.Color.White
-        Dim Fontfont As Font
-        Fontfont = New Font("Arial", 10, System.Drawing.FontStyle.Bold)
-        TextBox.Font = Fontfont
+        TextBox.Font = New Font("Arial", 10, System.Drawing.FontStyle.Bold)
         TextBox.Location = New Point(3 + PictureBox.Left, -2)
         TextBox.Text = VNr & " - " & Format(Now, "dd.MM.yyyy HH:mm") & " - " & CS
         TextBox.Visible = True
@@ -106,8 +103,7 @@ Partial Public Class MainForm
         Editing = False
 
         g.Dispose() ' **important step** free up CLR 
-        Dim ret = SaveFileDialog.ShowDialog()
-        If ret <> DialogResult.OK Then Return
+        If SaveFileDialog.ShowDialog() <> DialogResult.OK Then Return
 
         JPEGator.Bitmap.Save(SaveFileDialog.FileName, Image, CInt(JPEGQuality))
 
@@ -226,7 +222,7 @@ Partial Public Class MainForm
                                                              New Point(CInt(Math.Round(p2.X + dy)), CInt(Math.Round(p2.Y - dx))), _
                                                              New Point(CInt(Math.Round(p2.X - dy)), CInt(Math.Round(p2.Y + dx)))})
         End If
-        Dim half As Single = CType(Width / 2.0!, Single)
+        Dim half As Single = Width / 2.0!
         g.FillEllipse(myBrush, CInt(Math.Round(p1.X - half)), CInt(Math.Round(p1.Y - half)), Width, Width)
         g.FillEllipse(myBrush, CInt(Math.Round(p2.X - half)), CInt(Math.Round(p2.Y - half)), Width, Width)
         myBrush.Dispose()
@@ -295,7 +291,7 @@ Partial Public Class MainForm
     End Sub
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         AppPath = Path.GetDirectoryName(New Uri(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase).LocalPath)
-        Me.Width = CDbl(System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width) / 2 'the "2" gives you the half screen
+        Me.Width = System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width / 2 'the "2" gives you the half screen
         Me.Text = VNr
 A0:     LoadI(AppPath & "\PPC.exe")
         If UCase(CS) = "NOCALL" Then
@@ -438,7 +434,7 @@ A2:     Me.Text = VNr
             PictureBox.Height = Int(Me.Width / 1.25)
         End If
         PictureBox.Width = Me.Width - Korr
-        Label2.Top = Int(PictureBox.Top + PictureBox.Height)
+        Label2.Top = PictureBox.Top + PictureBox.Height
         Label2.Width = Me.Width - 13
     End Sub
 
@@ -449,33 +445,25 @@ A2:     Me.Text = VNr
 
     Private Sub MenuItem8_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem8.Click
         FontFontsize = MenuItem8.Text
-        Dim Fontfont As Font
-        Fontfont = New Font("Arial", CSng(FontFontsize), System.Drawing.FontStyle.Bold)
-        TextBox.Font = Fontfont
+        TextBox.Font = New Font("Arial", CSng(FontFontsize), System.Drawing.FontStyle.Bold)
         Geändert = True
     End Sub
 
     Private Sub MenuItem9_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem9.Click
         FontFontsize = MenuItem9.Text
-        Dim Fontfont As Font
-        Fontfont = New Font("Arial", CSng(FontFontsize), System.Drawing.FontStyle.Bold)
-        TextBox.Font = Fontfont
+        TextBox.Font = New Font("Arial", CSng(FontFontsize), System.Drawing.FontStyle.Bold)
         Geändert = True
     End Sub
 
     Private Sub MenuItem10_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem10.Click
         FontFontsize = MenuItem10.Text
-        Dim Fontfont As Font
-        Fontfont = New Font("Arial", CSng(FontFontsize), System.Drawing.FontStyle.Bold)
-        TextBox.Font = Fontfont
+        TextBox.Font = New Font("Arial", CSng(FontFontsize), System.Drawing.FontStyle.Bold)
         Geändert = True
     End Sub
 
     Private Sub MenuItem11_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem11.Click
         FontFontsize = MenuItem11.Text
-        Dim Fontfont As Font
-        Fontfont = New Font("Arial", CSng(FontFontsize), System.Drawing.FontStyle.Bold)
-        TextBox.Font = Fontfont
+        TextBox.Font = New Font("Arial", CSng(FontFontsize), System.Drawing.FontStyle.Bold)
         Geändert = True
     End Sub
 
@@ -575,54 +563,43 @@ A2:     Me.Text = VNr
         'open the file:
 
         Dim sWrite As New StreamWriter(FName)
-        Dim D As Object
-        D = Pseudo()
-        sWrite.WriteLine(D)                         'Speichere Fontfont.size
+        sWrite.WriteLine(Pseudo())                  'Speichere Fontfont.size
 
         sWrite.WriteLine(codeco2("V", FontFontsize, 147, 28))
 
-        D = Pseudo()
-        sWrite.WriteLine(D)                         'Speichere TextBox.ForeColor
+        sWrite.WriteLine(Pseudo())                  'Speichere TextBox.ForeColor
 
         sWrite.WriteLine(codeco2("V", FontForecolor, 47, 128))
 
-        D = Pseudo()
-        sWrite.WriteLine(D)                         'Speichere TextBox.BackColor
+        sWrite.WriteLine(Pseudo())                  'Speichere TextBox.BackColor
 
         sWrite.WriteLine(codeco2("V", FontBackcolor, 205, 100))
 
-        D = Pseudo()
-        sWrite.WriteLine(D)                         'Speichere PencilStrong
+        sWrite.WriteLine(Pseudo())                  'Speichere PencilStrong
 
         sWrite.WriteLine(codeco2("V", PencilStrong, 237, 238))
 
-        D = Pseudo()
-        sWrite.WriteLine(D)                         'Speichere JPEG-Quality
+        sWrite.WriteLine(Pseudo())                  'Speichere JPEG-Quality
 
         sWrite.WriteLine(codeco2("V", JPEGQuality, 12, 99))
 
-        D = Pseudo()
-        sWrite.WriteLine(D)                         'Speichere SN
+        sWrite.WriteLine(Pseudo())                  'Speichere SN
 
         sWrite.WriteLine(codeco2("V", SN, 122, 222))
 
-        D = Pseudo()
-        sWrite.WriteLine(D)                         'Speichere SU
+        sWrite.WriteLine(Pseudo())                  'Speichere SU
 
         sWrite.WriteLine(codeco2("V", SU, 83, 75))
 
-        D = Pseudo()
-        sWrite.WriteLine(D)                         'Speichere SP
+        sWrite.WriteLine(Pseudo())                  'Speichere SP
 
         sWrite.WriteLine(codeco2("V", SP, 245, 245))
 
-        D = Pseudo()
-        sWrite.WriteLine(D)                         'Speichere CS
+        sWrite.WriteLine(Pseudo())                  'Speichere CS
 
         sWrite.WriteLine(codeco2("V", CS, 164, 18))
 
-        D = Pseudo()
-        sWrite.WriteLine(D)
+        sWrite.WriteLine(Pseudo())
 
         sWrite.Close()
         Cursor.Current = Cursors.Default
@@ -656,8 +633,7 @@ A2:     Me.Text = VNr
                     Case 2
                         FontFontsize = Val(codeco2("E", Zeile, 147, 28))
 
-                        Dim NewFont As New Font("Arial", CSng(Val(FontFontsize)), System.Drawing.FontStyle.Bold)
-                        TextBox.Font = NewFont
+                        TextBox.Font = New Font("Arial", CSng(Val(FontFontsize)), System.Drawing.FontStyle.Bold)
                     Case 4
                         FontForecolor = codeco2("E", Zeile, 47, 128)
                         Select Case FontForecolor
@@ -690,17 +666,17 @@ A2:     Me.Text = VNr
                             Case "5"
                                 TextBox.BackColor = Color.Black
                         End Select
-                    Case "8"
+                    Case 8
                         PencilStrong = codeco2("E", Zeile, 237, 238)
-                    Case "10"
+                    Case 10
                         JPEGQuality = codeco2("E", Zeile, 12, 99)
-                    Case "12"
+                    Case 12
                         SN = codeco2("E", Zeile, 122, 222)
-                    Case "14"
+                    Case 14
                         SU = codeco2("E", Zeile, 83, 75)
-                    Case "16"
+                    Case 16
                         SP = codeco2("E", Zeile, 245, 245)
-                    Case "18"
+                    Case 18
                         CS = codeco2("E", Zeile, 164, 18)
                 End Select
             Loop Until Zeile Is Nothing
@@ -731,7 +707,7 @@ A2:     Me.Text = VNr
     End Sub
 
     Private Sub PictureBox_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox.Resize
-        Label2.Top = Int(PictureBox.Top + PictureBox.Height)
+        Label2.Top = PictureBox.Top + PictureBox.Height
     End Sub
 
     Sub Pause(ByVal Zeit)
@@ -774,7 +750,7 @@ A2:     Me.Text = VNr
 
         'open the file:
         Dim sWrite2 As New StreamWriter(FName)
-        sWrite2.WriteLine(Format(Now, "dd.MM.yyyy HH:mm:ss"), 47, 128)
+        sWrite2.WriteLine(Format(Now, "dd.MM.yyyy HH:mm:ss"))
         sWrite2.WriteLine(CS)
         sWrite2.WriteLine("all")
         sWrite2.WriteLine(Bef)
@@ -812,7 +788,7 @@ A2:     Me.Text = VNr
                 n = n + 1
                 Zeile = sRead.ReadLine
                 Select Case n
-                    Case Is = 2
+                    Case 2
                         RxVonCs = Zeile
 
                     Case 3
