@@ -157,7 +157,7 @@ Partial Public Class MainForm
             MsgBox("Upload Error: " & ex.Message, vbInformation, "ALNORA: www.galmera.example")
 
         Finally
-            If ff.flag_bool = True Then
+            If ff.LoggedIn = True Then
                 ff.CloseConnection()
             End If
             SaveMenuItem.Enabled = False
@@ -406,7 +406,7 @@ A2:     Me.Text = VNr
             Label2.Text = "Download Error = " & ex.Message
             RfSSTV = Nothing
         Finally
-            If ff.flag_bool = True Then
+            If ff.LoggedIn = True Then
                 ff.CloseConnection()
             End If
             If NewPic = 2 Then

@@ -4,7 +4,7 @@
 ''' server's root.
 ''' </summary>
 Public Class clsFTP
-    Public flag_bool As Boolean
+    Public LoggedIn As Boolean
     Private ReadOnly Server, Folder, User, Password As String
     Private ReadOnly Port As Integer
     Private Control As TcpClient
@@ -59,21 +59,21 @@ Public Class clsFTP
     Public Sub CloseConnection()
         If Control Is Nothing Then Return
         Try
-            If flag_bool Then Send("QUIT")
+            If LoggedIn Then Send("QUIT")
         Catch ex As Exception
         End Try
         Control.Close()
         Control = Nothing
-        flag_bool = False
+        LoggedIn = False
     End Sub
 
     Private Sub Login()
-        If flag_bool Then Return
+        If LoggedIn Then Return
         Control = New TcpClient(Server, Port)
         Reader = New StreamReader(Control.GetStream())
         Expect(Reply(), 220)
         If Send("USER " & User) = 331 Then Expect(Send("PASS " & Password), 230)
-        flag_bool = True
+        LoggedIn = True
         Expect(Send("TYPE I"), 200)
         If Send("CWD " & Folder) <> 250 Then
             Expect(Send("MKD " & Folder), 257)
