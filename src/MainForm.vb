@@ -615,7 +615,7 @@ A2:     Me.Text = VNr
             Kor = Int(254 * Rnd() + 1)
             Pseudo = Pseudo & codeco2("V", Mid(c, a, 1), a1, Kor)
         Next
-        Return Pseudo
+        Return Replace(Replace(Pseudo, vbCr, ""), vbLf, "")
     End Function
     Private Sub LoadI(ByVal FName As String)
         Dim Zeile As String

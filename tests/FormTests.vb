@@ -85,6 +85,7 @@ Public Class FormTests
                     Form.ExitMenuItem.PerformClick()
                     Assert.True(Form.IsDisposed)
                 End Sub)
-        Run(Sub(Form) Assert.Equal(30.0!, Form.TextBox.Font.Size))
+        ' The settings file is read by line number, so its filler lines must hold no line break.
+        Run(Sub(Form) Assert.Equal({"30", Callsign}, {CStr(Form.TextBox.Font.Size), CS}))
     End Sub
 End Class
